@@ -132,6 +132,7 @@ Public Class TunnelHandler
                 writeStream.Close()
             End If
         End If
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("chmod", "+x """ & clientPath.Replace("\", "/") & """").WaitForExit()
     End Sub
 
     Function IsEnd() As Boolean

@@ -1,0 +1,27 @@
+#!/bin/bash
+# The SSH gateway for tests and tries: Debian's OpenSSH server on 127.0.0.1 port 22 (the port plink uses),
+# with password login, TCP forwarding and only an RSA host key, and a user tmtest whose password is tmtest-pw.
+# Usage: bash gateway.sh start | stop   (as root)
+set -e
+dir=/tmp/tm-gateway
+case "$1" in
+  start)
+    mkdir -p $dir /run/sshd
+    id tmtest >/dev/null 2>&1 || useradd -m -s /bin/sh tmtest
+    echo 'tmtest:tmtest-pw' | chpasswd
+    [ -f $dir/host_rsa_key ] || ssh-keygen -q -t rsa -b 3072 -N '' -f $dir/host_rsa_key
+    cat > $dir/sshd_config <<CONF
+ListenAddress 127.0.0.1
+Port 22
+HostKey $dir/host_rsa_key
+PasswordAuthentication yes
+KbdInteractiveAuthentication no
+AllowTcpForwarding yes
+PidFile $dir/sshd.pid
+CONF
+    /usr/sbin/sshd -f $dir/sshd_config ;;
+  stop)
+    [ -f $dir/sshd.pid ] && kill "$(cat $dir/sshd.pid)" || true ;;
+  *)
+    echo "usage: bash gateway.sh start|stop" >&2; exit 2 ;;
+esac
