@@ -19,6 +19,8 @@ KbdInteractiveAuthentication no
 AllowTcpForwarding yes
 PidFile $dir/sshd.pid
 CONF
+    # plink then meets the gateway's key as new, and the program answers its question with "y"
+    sed -i '/@22:127\.0\.0\.1 /d' ~/.putty/sshhostkeys 2>/dev/null || true
     /usr/sbin/sshd -f $dir/sshd_config ;;
   stop)
     [ -f $dir/sshd.pid ] && kill "$(cat $dir/sshd.pid)" || true ;;

@@ -434,11 +434,11 @@ Partial Public Class FormMain
         End With
         Dim importFile As String
         If openfd.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' The file name is the last "\" segment, and the folder is the full path with "\" plus
-            ' that name removed. XMLHandler takes them as separate arguments.
-            Dim dir() As String = Strings.Split(openfd.FileName, "\")
+            ' The file name is the last path separator ("\" on Windows) segment, and the folder is the
+            ' full path with the separator plus that name removed. XMLHandler takes them as separate arguments.
+            Dim dir() As String = Strings.Split(openfd.FileName, IO.Path.DirectorySeparatorChar)
             importFile = dir(UBound(dir))
-            Dim IMHandle As New XMLHandler(Strings.Replace(openfd.FileName, "\" & importFile, ""), importFile)
+            Dim IMHandle As New XMLHandler(Strings.Replace(openfd.FileName, IO.Path.DirectorySeparatorChar & importFile, ""), importFile)
             Dim hasError As Boolean = False
             Dim xmlTunnels As ArrayList = Nothing
             Try
