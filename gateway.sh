@@ -4,8 +4,10 @@
 # Usage: bash gateway.sh start | stop   (as root)
 set -e
 dir=/tmp/tm-gateway
+stop() { [ -f $dir/sshd.pid ] && kill "$(cat $dir/sshd.pid)" 2>/dev/null && sleep 0.5 || true; }
 case "$1" in
   start)
+    stop
     mkdir -p $dir /run/sshd
     id tmtest >/dev/null 2>&1 || useradd -m -s /bin/sh tmtest
     echo 'tmtest:tmtest-pw' | chpasswd
@@ -23,7 +25,7 @@ CONF
     sed -i '/@22:127\.0\.0\.1 /d' ~/.putty/sshhostkeys 2>/dev/null || true
     /usr/sbin/sshd -f $dir/sshd_config ;;
   stop)
-    [ -f $dir/sshd.pid ] && kill "$(cat $dir/sshd.pid)" || true ;;
+    stop ;;
   *)
     echo "usage: bash gateway.sh start|stop" >&2; exit 2 ;;
 esac
