@@ -31,6 +31,24 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub Start_TheProgramRunsItsWindowAsTheReadmeStartsIt()
+        Dim temp As String = Path.Combine(Path.GetTempPath(), "start-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(temp)
+        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TunnelManager.exe")
+        Dim start As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
+        start.EnvironmentVariables("TMPDIR") = temp
+        Using program As Process = Process.Start(start)
+            Try
+                WaitFor(Function() File.Exists(Path.Combine(temp, "Tunnel Manager", "tunnels.xml")), 30)
+                Threading.Thread.Sleep(3000)
+                Assert.False(program.HasExited)
+            Finally
+                If Not program.HasExited Then program.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Start_CreatesAMissingTunnelFileEmpty()
         WithForm(Nothing, Sub(f) Assert.Empty(Grid(f)))
         Assert.Equal("<Tunnels></Tunnels>", File.ReadAllText(TunnelFile))

@@ -35,63 +35,50 @@ Public Class TunnelTests
         WaitFor(Function() t.IsEnd())
     End Sub
 
-    <Fact>
-    Public Sub BuildLocal_InTheForm_ShowsGoodAndDetails_StopCloses()
+    ''' <summary>
+    ''' Builds the grid's one tunnel with its tab's Build button, waits for GOOD, reads the greeting
+    ''' through it, does whileGood, then stops it with the tab's Stop button.
+    ''' </summary>
+    Private Shared Sub BuildUseAndStop(type As String, build As Func(Of FormMain, Button), [stop] As Func(Of FormMain, Button), Optional socks As Boolean = False, Optional whileGood As Action(Of FormMain) = Nothing)
         Dim greeter = StartGreeter()
         Dim port As Integer = FreePort()
-        WithForm(Tunnel("web", "LPF", port, "127.0.0.1", PortOf(greeter)),
+        WithForm(Tunnel("t", type, port, "127.0.0.1", PortOf(greeter)),
                  Sub(f)
                      SelectRow(f, 0)
-                     f.BBTunnel.PerformClick()
+                     build(f).PerformClick()
                      WaitFor(Function() Status(f, 0) = TunnelStatus.Ready, 30)
-                     Assert.Equal(Greeting(greeter), ReadLineThrough(port))
-                     Raise(f.DGV_Tunnel, "OnCellContentClick", New DataGridViewCellEventArgs(1, 0))
-                     Dim details As Form = f.tunnelsInfo(0)(2)
-                     Assert.True(details.Visible)
-                     Assert.Equal("web - details", details.Text)
-                     Assert.Contains("Access granted", details.Controls.Find(f.tboxName, False)(0).Text)
-                     CType(details.Controls.Find(f.bcloseName, False)(0), Button).PerformClick()
-                     Assert.False(details.Visible)
-                     f.BStop.PerformClick()
+                     Assert.Equal(Greeting(greeter), ReadLineThrough(port, If(socks, PortOf(greeter), 0)))
+                     whileGood?.Invoke(f)
+                     [stop](f).PerformClick()
                      WaitFor(Function() Status(f, 0) = TunnelStatus.Notstarted)
-                     Assert.False(PortIsOpen(port))
-                     Assert.True(f.BBTunnel.Enabled)
+                     WaitFor(Function() Not PortIsOpen(port))
+                     Assert.True(build(f).Enabled)
                  End Sub)
         greeter.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub BuildLocal_InTheForm_ShowsGoodAndDetails_StopCloses()
+        BuildUseAndStop("LPF", Function(f) f.BBTunnel, Function(f) f.BStop,
+                        whileGood:=Sub(f)
+                                       Raise(f.DGV_Tunnel, "OnCellContentClick", New DataGridViewCellEventArgs(1, 0))
+                                       Dim details As Form = f.tunnelsInfo(0)(2)
+                                       Assert.True(details.Visible)
+                                       Assert.Equal("t - details", details.Text)
+                                       Assert.Contains("Access granted", details.Controls.Find(f.tboxName, False)(0).Text)
+                                       CType(details.Controls.Find(f.bcloseName, False)(0), Button).PerformClick()
+                                       Assert.False(details.Visible)
+                                   End Sub)
     End Sub
 
     <Fact>
     Public Sub BuildRemote_InTheForm_TheGatewayPortReachesMyComputer()
-        Dim greeter = StartGreeter()
-        Dim port As Integer = FreePort()
-        WithForm(Tunnel("back", "RPF", port, "127.0.0.1", PortOf(greeter)),
-                 Sub(f)
-                     SelectRow(f, 0)
-                     f.B_BT_Remote.PerformClick()
-                     WaitFor(Function() Status(f, 0) = TunnelStatus.Ready, 30)
-                     Assert.Equal(Greeting(greeter), ReadLineThrough(port))
-                     f.B_STOP_Remote.PerformClick()
-                     WaitFor(Function() Status(f, 0) = TunnelStatus.Notstarted)
-                     WaitFor(Function() Not PortIsOpen(port))
-                 End Sub)
-        greeter.Stop()
+        BuildUseAndStop("RPF", Function(f) f.B_BT_Remote, Function(f) f.B_STOP_Remote)
     End Sub
 
     <Fact>
     Public Sub BuildDynamic_InTheForm_TheLocalPortIsASocksProxy()
-        Dim greeter = StartGreeter()
-        Dim port As Integer = FreePort()
-        WithForm(Tunnel("socks", "DF", port),
-                 Sub(f)
-                     SelectRow(f, 0)
-                     f.B_BT_Dyn.PerformClick()
-                     WaitFor(Function() Status(f, 0) = TunnelStatus.Ready, 30)
-                     Assert.Equal(Greeting(greeter), ReadLineThrough(port, PortOf(greeter)))
-                     f.B_Stop_Dyn.PerformClick()
-                     WaitFor(Function() Status(f, 0) = TunnelStatus.Notstarted)
-                     Assert.False(PortIsOpen(port))
-                 End Sub)
-        greeter.Stop()
+        BuildUseAndStop("DF", Function(f) f.B_BT_Dyn, Function(f) f.B_Stop_Dyn, socks:=True)
     End Sub
 
     <Fact>
