@@ -74,10 +74,11 @@ Friend Module Helpers
         Return CStr(f.DGV_Tunnel.Rows(row).Cells(1).Value)
     End Function
 
-    Public Function Tunnel(name As String, type As String, port As Object, Optional remoteServer As String = "127.0.0.1", Optional remotePort As Object = 22, Optional password As String = GatewayPassword) As String
+    Public Function Tunnel(name As String, type As String, port As Object, Optional remotePort As Object = 22) As String
+        Dim remoteServer As String = "127.0.0.1"
         If type = "DF" Then remoteServer = "" : remotePort = ""
         Return String.Format("<{0} Type=""{1}"" LocalPort=""{2}"" GatewayServer=""{3}"" GatewayServerUser=""{4}"" GatewayServerPWD=""{5}"" RemoteServer=""{6}"" RemoteServerPort=""{7}"" />",
-                             name, type, port, Gateway, GatewayUser, password, remoteServer, remotePort)
+                             name, type, port, Gateway, GatewayUser, GatewayPassword, remoteServer, remotePort)
     End Function
 
     ''' <summary>Keeps the UI thread's messages flowing until the condition holds.</summary>
@@ -152,7 +153,7 @@ Friend Module Helpers
     Public Function FreePort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        Dim port As Integer = PortOf(l)
         l.Stop()
         Return port
     End Function

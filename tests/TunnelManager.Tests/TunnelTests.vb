@@ -42,7 +42,7 @@ Public Class TunnelTests
     Private Shared Sub BuildUseAndStop(type As String, build As Func(Of FormMain, Button), [stop] As Func(Of FormMain, Button), Optional socks As Boolean = False, Optional whileGood As Action(Of FormMain) = Nothing)
         Dim greeter = StartGreeter()
         Dim port As Integer = FreePort()
-        WithForm(Tunnel("t", type, port, "127.0.0.1", PortOf(greeter)),
+        WithForm(Tunnel("t", type, port, PortOf(greeter)),
                  Sub(f)
                      SelectRow(f, 0)
                      build(f).PerformClick()
