@@ -1,6 +1,7 @@
 #!/bin/bash
 # The SSH gateway for tests and tries: Debian's OpenSSH server on 127.0.0.1 port 22 (the port plink uses),
-# with password login, TCP forwarding and only an RSA host key, and a user tmtest whose password is tmtest-pw.
+# with password login, TCP forwarding and only an Ed25519 host key, and a user tmtest whose password is
+# 'tmtest pw' (with a space).
 # Usage: bash gateway.sh start | stop   (as root)
 set -e
 dir=/tmp/tm-gateway
@@ -10,12 +11,12 @@ case "$1" in
     stop
     mkdir -p $dir /run/sshd
     id tmtest >/dev/null 2>&1 || useradd -m -s /bin/sh tmtest
-    echo 'tmtest:tmtest-pw' | chpasswd
-    [ -f $dir/host_rsa_key ] || ssh-keygen -q -t rsa -b 3072 -N '' -f $dir/host_rsa_key
+    echo 'tmtest:tmtest pw' | chpasswd
+    [ -f $dir/host_ed25519_key ] || ssh-keygen -q -t ed25519 -N '' -f $dir/host_ed25519_key
     cat > $dir/sshd_config <<CONF
 ListenAddress 127.0.0.1
 Port 22
-HostKey $dir/host_rsa_key
+HostKey $dir/host_ed25519_key
 PasswordAuthentication yes
 KbdInteractiveAuthentication no
 AllowTcpForwarding yes

@@ -175,15 +175,14 @@ Partial Public Class FormMain
                         TTName.Focus()
                         Return
                     End If
-                    ' A port is 2 to 6 digits and cannot start with zero. For example, "22" and
-                    ' "8080" pass, while "8" and "080" are rejected. Numerically, anything from 10
-                    ' to 999999 matches.
-                    If Not Regex.IsMatch(tunnelLPort, "^[1-9]\d{1,5}$") Then
+                    ' A port is 2 to 6 digits, cannot start with zero and is at most 65535. For
+                    ' example, "22" and "8080" pass, while "8", "080" and "70000" are rejected.
+                    If Not Regex.IsMatch(tunnelLPort, "^[1-9]\d{1,5}$") OrElse CInt(tunnelLPort) > 65535 Then
                         MsgBox(portcheck, MsgBoxStyle.Information, msgboxTitle)
                         TLPort.Focus()
                         Return
                     End If
-                    If Not Regex.IsMatch(tunnelRPort, "^[1-9]\d{1,5}$") Then
+                    If Not Regex.IsMatch(tunnelRPort, "^[1-9]\d{1,5}$") OrElse CInt(tunnelRPort) > 65535 Then
                         MsgBox(portcheck, MsgBoxStyle.Information, msgboxTitle)
                         TRSPort.Focus()
                         Return
@@ -267,12 +266,12 @@ Partial Public Class FormMain
                         T_TN_Remote.Focus()
                         Return
                     End If
-                    If Not Regex.IsMatch(tunnelLPort, "^[1-9]\d{1,5}$") Then
+                    If Not Regex.IsMatch(tunnelLPort, "^[1-9]\d{1,5}$") OrElse CInt(tunnelLPort) > 65535 Then
                         MsgBox(portcheck, MsgBoxStyle.Information, msgboxTitle)
                         T_RSP_Remote.Focus()
                         Return
                     End If
-                    If Not Regex.IsMatch(tunnelRPort, "^[1-9]\d{1,5}$") Then
+                    If Not Regex.IsMatch(tunnelRPort, "^[1-9]\d{1,5}$") OrElse CInt(tunnelRPort) > 65535 Then
                         MsgBox(portcheck, MsgBoxStyle.Information, msgboxTitle)
                         T_MCP_Remote.Focus()
                         Return
@@ -341,7 +340,7 @@ Partial Public Class FormMain
                         T_TN_Dyn.Focus()
                         Return
                     End If
-                    If Not Regex.IsMatch(dynport, "^[1-9]\d{1,5}$") Then
+                    If Not Regex.IsMatch(dynport, "^[1-9]\d{1,5}$") OrElse CInt(dynport) > 65535 Then
                         MsgBox(portcheck, MsgBoxStyle.Information, msgboxTitle)
                         T_MCP_Dyn.Focus()
                         Return

@@ -183,11 +183,12 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' With exactly one row selected, the saved settings are reloaded by that row's name. Otherwise
-    ''' the local fields are cleared and reopened for editing.
+    ''' With exactly one saved row selected, the saved settings are reloaded by that row's name.
+    ''' Otherwise, as for a new row that has no name yet, the local fields are cleared and reopened
+    ''' for editing.
     ''' </summary>
     Private Sub BReset_Click(sender As Object, e As EventArgs) Handles BReset.Click
-        If DGV_Tunnel.SelectedRows.Count = 1 Then
+        If DGV_Tunnel.SelectedRows.Count = 1 AndAlso Not IsNothing(DGV_Tunnel.SelectedRows(0).Cells(0).Value) Then
             Dim cell As DataGridViewCell = DGV_Tunnel.SelectedRows(0).Cells(0)
             LoadOriginalData(cell.Value)
         Else
@@ -203,7 +204,7 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub B_Reset_Remote_Click(sender As Object, e As EventArgs) Handles B_Reset_Remote.Click
-        If DGV_Tunnel.SelectedRows.Count = 1 Then
+        If DGV_Tunnel.SelectedRows.Count = 1 AndAlso Not IsNothing(DGV_Tunnel.SelectedRows(0).Cells(0).Value) Then
             Dim cell As DataGridViewCell = DGV_Tunnel.SelectedRows(0).Cells(0)
             ' LoadOriginalData picks the tab from the saved tunnel type, not from the button that
             ' was pressed.
@@ -221,7 +222,7 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub B_Reset_Dyn_Click(sender As Object, e As EventArgs) Handles B_Reset_Dyn.Click
-        If DGV_Tunnel.SelectedRows.Count = 1 Then
+        If DGV_Tunnel.SelectedRows.Count = 1 AndAlso Not IsNothing(DGV_Tunnel.SelectedRows(0).Cells(0).Value) Then
             Dim cell As DataGridViewCell = DGV_Tunnel.SelectedRows(0).Cells(0)
             LoadOriginalData(cell.Value)
         Else

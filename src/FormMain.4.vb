@@ -64,7 +64,7 @@ Partial Public Class FormMain
         Next
     End Sub
     Public Sub ModifyButtonControlsAboutStatus()
-        If (DGV_Tunnel.SelectedRows.Count > 1) Then
+        If (DGV_Tunnel.SelectedRows.Count > 0) Then
             If (Not IsNothing(DGV_Tunnel.SelectedRows(0).Cells(0))) Then
                 'If tunnel is build,stop will be true;else false
                 Dim isBuild As Boolean = False
@@ -73,7 +73,7 @@ Partial Public Class FormMain
 
                 Dim selectedTunnelType As String
                 For ic As Integer = 0 To tunnelsInfo.Count - 1
-                    If DGV_Tunnel.Rows(0).Cells(0).Value.ToString = tunnelsInfo(ic)(0) Then
+                    If DGV_Tunnel.SelectedRows(0).Cells(0).Value.ToString = tunnelsInfo(ic)(0) Then
                         Dim selectedTunnel As TunnelHandler = CType(tunnelsInfo(ic)(1), TunnelHandler)
                         If (Not IsNothing(selectedTunnel)) Then
                             isBuild = selectedTunnel.getBeginBuid()
@@ -84,12 +84,13 @@ Partial Public Class FormMain
                 Next
                 ' Column 2 holds the tunnel type. After ToLower, "l", "r" and "d" pick the local,
                 ' remote and dynamic tab buttons, and any other value changes nothing.
-                selectedTunnelType = DGV_Tunnel.Rows(0).Cells(2).Value.ToString.ToLower
+                selectedTunnelType = DGV_Tunnel.SelectedRows(0).Cells(2).Value.ToString.ToLower
                 ' When the build and stop flags differ, the buttons follow the status in column 1.
                 ' Building or Ready allows only Stop, Error allows only Build, and Notstarted
-                ' leaves both buttons as they were.
+                ' leaves both buttons as they were. When both flags are set, both buttons are
+                ' disabled; when neither is, the tunnel is idle and the buttons stay as they were.
                 If (isBuild <> isStop) Then
-                    Dim status As String = DGV_Tunnel.Rows(0).Cells(1).Value.ToString
+                    Dim status As String = DGV_Tunnel.SelectedRows(0).Cells(1).Value.ToString
                     Select Case selectedTunnelType
                         Case "l"
                             Select Case status
@@ -129,7 +130,7 @@ Partial Public Class FormMain
                             End Select
                     End Select
 
-                ElseIf (isBuild = isStop) Then
+                ElseIf (isBuild And isStop) Then
                     Select Case selectedTunnelType
                         Case "l"
                             BBTunnel.Enabled = False
@@ -453,9 +454,9 @@ Partial Public Class FormMain
                 If xmlTunnels.Count > 0 Then 'read xml of config and insert to datagrid
                     For ic As Integer = 0 To xmlTunnels.Count - 1
                         Me.DGV_Tunnel.ClearSelection()
-                        ' Renames a clashing tunnel by counting the grid rows whose name equals
-                        ' the current candidate. For example, rows "web" then "web_dup1" turn an
-                        ' imported "web" into "web_dup1" and then "web_dup2". This keeps names
+                        ' Renames a clashing tunnel to the next "_dup" number and scans the grid
+                        ' again for the new candidate. For example, rows "web" and "web_dup1", in
+                        ' either order, turn an imported "web" into "web_dup2". This keeps names
                         ' unique for the first-match lookups on tunnelsInfo and the grid.
                         Dim tunnelName As String = xmlTunnels(ic)(0)
                         Dim TN As String = tunnelName
@@ -464,6 +465,7 @@ Partial Public Class FormMain
                             If DGV_Tunnel.Rows(ir).Cells(0).Value.ToString = TN Then
                                 id += 1
                                 TN = tunnelName & "_dup" & id.ToString
+                                ir = -1
                             End If
                         Next
                         InsertTunnelsTableFromXML(TN, xmlTunnels(ic)(1))   '插入表格一栏

@@ -32,6 +32,8 @@ Public Class TunnelHandler
     Dim clientFolderPath As String = My.Computer.FileSystem.SpecialDirectories.Temp & "\Tunnel Manager"
     Dim clientName = "tmclient"
     Dim clientPath As String = clientFolderPath & "\" & clientName
+    ' The gateway password goes to the client in this file, so that it is not on the command line
+    Dim pwFilePath As String = clientFolderPath & "\pw" & Guid.NewGuid().ToString("N")
 
     Dim regxForTunnelUp As String = ""
     Dim regxForTunnelSaveHostKey As String = ""
@@ -45,12 +47,12 @@ Public Class TunnelHandler
         _gatewaypwd = sshserverpwd
         _serverToBeAccessed = remoteserver
         _serverPortToBeAccessed = remoteserverport
-        _plinkCommandForTunnel = "-ssh -v -C -N -L " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pw " & _gatewaypwd
+        _plinkCommandForTunnel = "-ssh -v -C -N -L " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath.Replace("\", IO.Path.DirectorySeparatorChar) & """"
 
         regxForTunnelUp = "(.|\n)*Looking up host """ _
                     + ConvertRegxInString(_gatewayServer) _
                     + """(.|\n)*Connecting to " + ConvertRegxInString(_gatewayServer) _
-                    + " port (.|\n)*Host key fingerprint is:(.|\n)*ssh-rsa(.|\n)*Using username """ + ConvertRegxInString(_gatewayUser) _
+                    + " port (.|\n)*Host key fingerprint is:(.|\n)*Using username """ + ConvertRegxInString(_gatewayUser) _
                     + """(.|\n)*Sent password(.|\n)*Access granted(.|\n)*Local port " + _exposedPort _
                     + " forwarding to " + ConvertRegxInString(_serverToBeAccessed) _
                     + ":" + _serverPortToBeAccessed _
@@ -58,7 +60,7 @@ Public Class TunnelHandler
         regxForTunnelSaveHostKey = "(.|\n)*Looking up host """ _
                             + ConvertRegxInString(_gatewayServer) _
                             + """(.|\n)*Connecting to " + _gatewayServer _
-                            + " port (.|\n)*key fingerprint is:(.|\n)*ssh-rsa(.|\n)*If you trust this host, enter ""y"" to add the key to(.|n)*"
+                            + " port (.|\n)*key fingerprint is:(.|\n)*If you trust this host, enter ""y"" to add the key to(.|n)*"
     End Sub
 
     Sub New(ByVal remoteport As Integer, ByVal sshserverhost As String, ByVal sshserveruser As String, ByVal sshserverpwd As String, ByVal mycommputer As String, ByVal mycommputerport As String)
@@ -70,13 +72,13 @@ Public Class TunnelHandler
         _gatewaypwd = sshserverpwd
         _serverToBeAccessed = mycommputer
         _serverPortToBeAccessed = mycommputerport
-        _plinkCommandForTunnel = "-ssh -v -C -N -R " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pw " & _gatewaypwd
+        _plinkCommandForTunnel = "-ssh -v -C -N -R " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath.Replace("\", IO.Path.DirectorySeparatorChar) & """"
 
 
         regxForTunnelUp = "(.|\n)*Looking up host """ _
                            + ConvertRegxInString(_gatewayServer) _
                            + """(.|\n)*Connecting to " + ConvertRegxInString(_gatewayServer) _
-                           + " port (.|\n)*Host key fingerprint is:(.|\n)*ssh-rsa(.|\n)*Using username """ + ConvertRegxInString(_gatewayUser) _
+                           + " port (.|\n)*Host key fingerprint is:(.|\n)*Using username """ + ConvertRegxInString(_gatewayUser) _
                            + """(.|\n)*Sent password(.|\n)*Access granted(.|\n)*Requesting remote port " + _exposedPort _
                            + " forward to " + ConvertRegxInString(_serverToBeAccessed) _
                            + ":" + _serverPortToBeAccessed _
@@ -84,7 +86,7 @@ Public Class TunnelHandler
         regxForTunnelSaveHostKey = "(.|\n)*Looking up host """ _
                               + ConvertRegxInString(_gatewayServer) _
                               + """(.|\n)*Connecting to " + ConvertRegxInString(_gatewayServer) _
-                              + " port (.|\n)*key fingerprint is:(.|\n)*ssh-rsa(.|\n)*If you trust this host, enter ""y"" to add the key to(.|n)*"
+                              + " port (.|\n)*key fingerprint is:(.|\n)*If you trust this host, enter ""y"" to add the key to(.|n)*"
 
     End Sub
 
@@ -95,18 +97,18 @@ Public Class TunnelHandler
         _gatewayServer = sshserverhost
         _gatewayUser = sshserveruser
         _gatewaypwd = sshserverpwd
-        _plinkCommandForTunnel = "-ssh -v -C -N -D " & _exposedPort & "  " & _gatewayUser & "@" & _gatewayServer & " -pw " & _gatewaypwd
+        _plinkCommandForTunnel = "-ssh -v -C -N -D " & _exposedPort & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath.Replace("\", IO.Path.DirectorySeparatorChar) & """"
 
         regxForTunnelUp = "(.|\n)*Looking up host """ _
             + ConvertRegxInString(_gatewayServer) _
             + """(.|\n)*Connecting to " + ConvertRegxInString(_gatewayServer) _
-            + " port (.|\n)*Host key fingerprint is:(.|\n)*ssh-rsa(.|\n)*Using username """ + ConvertRegxInString(_gatewayUser) _
+            + " port (.|\n)*Host key fingerprint is:(.|\n)*Using username """ + ConvertRegxInString(_gatewayUser) _
             + """(.|\n)*Sent password(.|\n)*Access granted(.|\n)*Local port " + _exposedPort _
             + " SOCKS dynamic forwarding(.|\n)*"
         regxForTunnelSaveHostKey = "(.|\n)*Looking up host """ _
                     + ConvertRegxInString(_gatewayServer) _
                     + """(.|\n)*Connecting to " + _gatewayServer _
-                    + " port (.|\n)*key fingerprint is:(.|\n)*ssh-rsa(.|\n)*If you trust this host, enter ""y"" to add the key to(.|n)*"
+                    + " port (.|\n)*key fingerprint is:(.|\n)*If you trust this host, enter ""y"" to add the key to(.|n)*"
     End Sub
 
     Sub PrepareClient()
@@ -127,9 +129,12 @@ Public Class TunnelHandler
                 Dim clientName = "tmc20161130zyt"
                 Dim clientMPaht As String = clientFolderPath & "\" & clientName
                 clientPath = clientMPaht
-                Dim writeStream As IO.Stream = IO.File.Create(clientMPaht)
-                writeStream.Write(b, 0, b.Length)
-                writeStream.Close()
+                ' A fallback of the right size may be running in another tunnel and is kept as it is
+                If (Not IO.File.Exists(clientMPaht) OrElse New IO.FileInfo(clientMPaht).Length <> b.Length) Then
+                    Dim writeStream As IO.Stream = IO.File.Create(clientMPaht)
+                    writeStream.Write(b, 0, b.Length)
+                    writeStream.Close()
+                End If
             End If
         End If
         If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("chmod", "+x """ & clientPath.Replace("\", "/") & """").WaitForExit()
@@ -195,6 +200,7 @@ Public Class TunnelHandler
             plink_process.StartInfo.RedirectStandardOutput = True
             plink_process.StartInfo.RedirectStandardError = True
             plink_process.StartInfo.CreateNoWindow = True
+            IO.File.WriteAllText(pwFilePath, _gatewaypwd)
             plink_process.Start()
             tempOutPut = ""
 
@@ -218,6 +224,7 @@ Public Class TunnelHandler
 
             Try
                 Do
+                    If (tempOutPut <> "") Then IO.File.Delete(pwFilePath)
                     If (tunnelReady = True) Then
                         setOutPut(tempOutPut)
                     ElseIf (Regex.IsMatch(tempOutPut, regxForTunnelUp) = True) Then
@@ -243,6 +250,7 @@ Public Class TunnelHandler
                     errorMsg = ex.Message
                 End If
             Finally
+                IO.File.Delete(pwFilePath)
                 If (stopByUser = False) Then
                     If (tunnelReady = False) Then
                         If (timeOut >= maxMillSeconds) Then
@@ -262,7 +270,7 @@ Public Class TunnelHandler
                         Else
                             setStatus(TunnelStatus.GetError)
 
-                            setOutPut(tempOutPut)
+                            setOutPut(tempOutPut & vbNewLine & errorMsg)
                             Try
                                 plink_process.Kill()
                             Catch ex As Exception
@@ -313,6 +321,7 @@ Public Class TunnelHandler
             plink_process.StartInfo.RedirectStandardOutput = True
             plink_process.StartInfo.RedirectStandardError = True
             plink_process.StartInfo.CreateNoWindow = True
+            IO.File.WriteAllText(pwFilePath, _gatewaypwd)
             plink_process.Start()
             tempOutPut = ""
 
@@ -336,6 +345,7 @@ Public Class TunnelHandler
 
             Try
                 Do
+                    If (tempOutPut <> "") Then IO.File.Delete(pwFilePath)
                     If (tunnelReady = True) Then
                         setOutPut(tempOutPut)
                     ElseIf (Regex.IsMatch(tempOutPut, regxForTunnelUp) = True) Then
@@ -361,6 +371,7 @@ Public Class TunnelHandler
                     errorMsg = ex.Message
                 End If
             Finally
+                IO.File.Delete(pwFilePath)
                 If (stopByUser = False) Then
                     If (tunnelReady = False) Then
                         If (timeOut >= maxMillSeconds) Then
@@ -380,7 +391,7 @@ Public Class TunnelHandler
                         Else
                             setStatus(TunnelStatus.GetError)
 
-                            setOutPut(tempOutPut)
+                            setOutPut(tempOutPut & vbNewLine & errorMsg)
                             Try
                                 plink_process.Kill()
                             Catch ex As Exception
@@ -418,7 +429,9 @@ Public Class TunnelHandler
 
     Sub OnDataReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
         If (IsNothing(e.Data) = False) Then
-            tempOutPut = tempOutPut & vbNewLine & e.Data
+            SyncLock Me
+                tempOutPut = tempOutPut & vbNewLine & e.Data
+            End SyncLock
         End If
     End Sub
 

@@ -62,6 +62,9 @@ Public Class FormTests
                      Assert.Equal({" NEW "}, Grid(f))
                      Assert.True(f.TTName.Enabled)
                      Fill(LocalBoxes(f), "web", "8080", "gw", "user", "pw", "srv", "80")
+                     Assert.Empty(Answering(AddressOf f.BReset.PerformClick, "OK"))
+                     Assert.Equal("", f.TTName.Text)
+                     Fill(LocalBoxes(f), "web", "8080", "gw", "user", "pw", "srv", "80")
                      Assert.Equal({f.saveconfirm}, Answering(AddressOf f.BSave.PerformClick, "Yes"))
                      Assert.Equal({"web NOT STARTED L"}, Grid(f))
                      Assert.Equal({"web LPF 8080 gw user pw srv 80"}, SavedTunnels())
@@ -84,7 +87,7 @@ Public Class FormTests
                          Fill(LocalBoxes(f), c.Item1)
                          Assert.Equal(c.Item2, ClickAnswering(f.BSave))
                      Next
-                     Assert.Equal({"web LPF 8080 127.0.0.1 tmtest tmtest-pw 127.0.0.1 22"}, SavedTunnels())
+                     Assert.Equal({"web LPF 8080 127.0.0.1 tmtest " & GatewayPassword & " 127.0.0.1 22"}, SavedTunnels())
                  End Sub)
     End Sub
 
@@ -95,6 +98,8 @@ Public Class FormTests
                      f.Tabs.SelectedIndex = 1
                      f.BAdd.PerformClick()
                      Fill(RemoteBoxes(f), "back", "9090", "gw", "user", "", "me", "22")
+                     Assert.Empty(Answering(AddressOf f.B_Reset_Remote.PerformClick, "OK"))
+                     Assert.Equal("", f.T_TN_Remote.Text)
                      Assert.Equal(f.allfieldsblankcheck, ClickAnswering(f.B_Save_Remote))
                      Fill(RemoteBoxes(f), "back", "9090", "gw", "user", "pw", "me", "0x16")
                      Assert.Equal(f.portcheck, ClickAnswering(f.B_Save_Remote))
@@ -114,6 +119,8 @@ Public Class FormTests
                      f.Tabs.SelectedIndex = 2
                      f.BAdd.PerformClick()
                      Fill(DynBoxes(f), "socks", "1080", "gw", "user", "")
+                     Assert.Empty(Answering(AddressOf f.B_Reset_Dyn.PerformClick, "OK"))
+                     Assert.Equal("", f.T_TN_Dyn.Text)
                      Assert.Equal(f.allfieldsblankcheck, ClickAnswering(f.B_Save_Dyn))
                      Fill(DynBoxes(f), "so cks", "1080", "gw", "user", "pw")
                      Assert.Equal(f.TNcheck, ClickAnswering(f.B_Save_Dyn))
@@ -128,16 +135,16 @@ Public Class FormTests
 
     <Fact>
     Public Sub SelectEditRenameAndReset()
-        WithForm(Web & Socks,
+        WithForm(Web & Socks & Tunnel("mail", "LPF", 2525),
                  Sub(f)
                      SelectRow(f, 1)
                      Assert.Equal(2, f.Tabs.SelectedIndex)
-                     Assert.Equal({"socks", "1080", "127.0.0.1", "tmtest", "tmtest-pw"}, DynBoxes(f).Select(Function(b) b.Text))
+                     Assert.Equal({"socks", "1080", "127.0.0.1", "tmtest", GatewayPassword}, DynBoxes(f).Select(Function(b) b.Text))
                      f.B_Save_Dyn.PerformClick()
                      Assert.True(f.T_TN_Dyn.Enabled)
                      Fill(DynBoxes(f), "proxy", "1081", "gw", "user", "pw")
                      Assert.Equal(f.saveconfirm, ClickAnswering(f.B_Save_Dyn, "Yes"))
-                     Assert.Equal({"web NOT STARTED L", "proxy NOT STARTED D"}, Grid(f))
+                     Assert.Equal({"web NOT STARTED L", "proxy NOT STARTED D", "mail NOT STARTED L"}, Grid(f))
                      Assert.Equal("proxy DF 1081 gw user pw  ", SavedTunnels()(1))
                      f.B_Save_Dyn.PerformClick()
                      f.T_MCP_Dyn.Text = "2222"
@@ -146,6 +153,8 @@ Public Class FormTests
                      SelectRow(f, 0)
                      Assert.Equal(0, f.Tabs.SelectedIndex)
                      Assert.Equal("8080", f.TLPort.Text)
+                     f.DGV_Tunnel.Rows(2).Selected = True
+                     Assert.True(f.BBTunnel.Enabled And Not f.BStop.Enabled)
                  End Sub)
     End Sub
 
@@ -194,7 +203,7 @@ Public Class FormTests
                      Assert.Equal({"web NOT STARTED L", "web_dup1 NOT STARTED D", "back NOT STARTED R", "web_dup2 NOT STARTED D", "back_dup1 NOT STARTED R"}, Grid(f))
                  End Sub)
         Assert.Equal({"web", "web_dup1", "back", "web_dup2", "back_dup1"}, SavedTunnels().Select(Function(t) t.Split(" "c)(0)))
-        Assert.Equal("web_dup1 DF 1081 127.0.0.1 tmtest tmtest-pw  ", SavedTunnels()(1))
+        Assert.Equal("web_dup1 DF 1081 127.0.0.1 tmtest " & GatewayPassword & "  ", SavedTunnels()(1))
     End Sub
 
     <Fact>

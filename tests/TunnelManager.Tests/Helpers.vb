@@ -14,7 +14,7 @@ Imports System.Threading
 Friend Module Helpers
     Public Const Gateway As String = "127.0.0.1"
     Public Const GatewayUser As String = "tmtest"
-    Public Const GatewayPassword As String = "tmtest-pw"
+    Public Const GatewayPassword As String = "tmtest pw"
     Public ReadOnly TunnelFile As String = Path.Combine(Path.GetTempPath(), "Tunnel Manager", "tunnels.xml")
 
     ''' <summary>Runs the steps on a new STA thread and throws what they threw.</summary>

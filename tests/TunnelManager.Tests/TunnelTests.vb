@@ -17,6 +17,9 @@ Public Class TunnelTests
             WaitFor(Function() t.getStatus() = TunnelStatus.Ready, 30)
             Assert.False(t.IsEnd())
             Assert.Equal(Greeting(greeter), ReadLineThrough(port))
+            ' The password is on no SSH client's command line, where other processes could read it
+            Dim clients As String = Process.Start(New ProcessStartInfo("pgrep", "-a plink") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+            Assert.True(clients.Contains("-L " & port) And Not clients.Contains(GatewayPassword), clients)
             t.StopTunnel()
             Assert.Equal(TunnelStatus.Notstarted, t.getStatus())
             Assert.True(t.IsEnd())
