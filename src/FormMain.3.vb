@@ -171,11 +171,12 @@ Partial Public Class FormMain
             End If
         End If
         ' Only the first unselected NewAdd row is removed. Exit For is needed because the upper
-        ' bound is fixed when the loop starts, and going on after RemoveAt would index past the
-        ' last row.
+        ' bound is fixed when the loop starts. The removal waits until the grid has finished the
+        ' selection change that raised this event, which may still read the row.
         For ind As Integer = 0 To DGV_Tunnel.Rows.Count - 1
             If DGV_Tunnel.Rows(ind).Cells(1).Value = TunnelStatus.NewAdd And Not DGV_Tunnel.Rows(ind).Cells(1).Selected Then
-                DGV_Tunnel.Rows.RemoveAt(ind)
+                Dim newRow As DataGridViewRow = DGV_Tunnel.Rows(ind)
+                BeginInvoke(Sub() If Not IsNothing(newRow.DataGridView) Then DGV_Tunnel.Rows.Remove(newRow))
                 Exit For
             End If
         Next

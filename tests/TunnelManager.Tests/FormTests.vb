@@ -87,6 +87,11 @@ Public Class FormTests
                          Fill(LocalBoxes(f), c.Item1)
                          Assert.Equal(c.Item2, ClickAnswering(f.BSave))
                      Next
+                     ' A click on another tunnel drops the unsaved row and loads that tunnel
+                     Dim webRow = f.DGV_Tunnel.GetRowDisplayRectangle(0, False)
+                     Raise(f.DGV_Tunnel, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, webRow.X + 5, webRow.Y + 5, 0))
+                     WaitFor(Function() Grid(f).Length = 1)
+                     Assert.Equal("web", f.TTName.Text)
                      Assert.Equal({"web LPF 8080 127.0.0.1 tmtest " & GatewayPassword & " 127.0.0.1 22"}, SavedTunnels())
                  End Sub)
     End Sub
