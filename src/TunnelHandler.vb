@@ -33,7 +33,7 @@ Public Class TunnelHandler
     Dim clientName = "tmclient"
     Dim clientPath As String = clientFolderPath & "\" & clientName
     ' The gateway password goes to the client in this file, so that it is not on the command line
-    Dim pwFilePath As String = clientFolderPath & "\pw" & Guid.NewGuid().ToString("N")
+    Dim pwFilePath As String = (clientFolderPath & "\pw" & Guid.NewGuid().ToString("N")).Replace("\", IO.Path.DirectorySeparatorChar)
 
     Dim regxForTunnelUp As String = ""
     Dim regxForTunnelSaveHostKey As String = ""
@@ -47,7 +47,7 @@ Public Class TunnelHandler
         _gatewaypwd = sshserverpwd
         _serverToBeAccessed = remoteserver
         _serverPortToBeAccessed = remoteserverport
-        _plinkCommandForTunnel = "-ssh -v -C -N -L " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath.Replace("\", IO.Path.DirectorySeparatorChar) & """"
+        _plinkCommandForTunnel = "-ssh -v -C -N -L " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath & """"
 
         regxForTunnelUp = "(.|\n)*Looking up host """ _
                     + ConvertRegxInString(_gatewayServer) _
@@ -72,7 +72,7 @@ Public Class TunnelHandler
         _gatewaypwd = sshserverpwd
         _serverToBeAccessed = mycommputer
         _serverPortToBeAccessed = mycommputerport
-        _plinkCommandForTunnel = "-ssh -v -C -N -R " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath.Replace("\", IO.Path.DirectorySeparatorChar) & """"
+        _plinkCommandForTunnel = "-ssh -v -C -N -R " & _exposedPort & ":" & _serverToBeAccessed & ":" & _serverPortToBeAccessed & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath & """"
 
 
         regxForTunnelUp = "(.|\n)*Looking up host """ _
@@ -97,7 +97,7 @@ Public Class TunnelHandler
         _gatewayServer = sshserverhost
         _gatewayUser = sshserveruser
         _gatewaypwd = sshserverpwd
-        _plinkCommandForTunnel = "-ssh -v -C -N -D " & _exposedPort & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath.Replace("\", IO.Path.DirectorySeparatorChar) & """"
+        _plinkCommandForTunnel = "-ssh -v -C -N -D " & _exposedPort & "  " & _gatewayUser & "@" & _gatewayServer & " -pwfile """ & pwFilePath & """"
 
         regxForTunnelUp = "(.|\n)*Looking up host """ _
             + ConvertRegxInString(_gatewayServer) _
@@ -224,11 +224,11 @@ Public Class TunnelHandler
 
             Try
                 Do
-                    If (tempOutPut <> "") Then IO.File.Delete(pwFilePath)
                     If (tunnelReady = True) Then
                         setOutPut(tempOutPut)
                     ElseIf (Regex.IsMatch(tempOutPut, regxForTunnelUp) = True) Then
                         tunnelReady = True
+                        IO.File.Delete(pwFilePath)
                         setStatus(TunnelStatus.Ready)
                         setOutPut(tempOutPut)
                     ElseIf (cancelSaveHostKey = True And Regex.IsMatch(tempOutPut, regxForTunnelSaveHostKey) = True) Then
@@ -345,11 +345,11 @@ Public Class TunnelHandler
 
             Try
                 Do
-                    If (tempOutPut <> "") Then IO.File.Delete(pwFilePath)
                     If (tunnelReady = True) Then
                         setOutPut(tempOutPut)
                     ElseIf (Regex.IsMatch(tempOutPut, regxForTunnelUp) = True) Then
                         tunnelReady = True
+                        IO.File.Delete(pwFilePath)
                         setStatus(TunnelStatus.Ready)
                         setOutPut(tempOutPut)
                     ElseIf (cancelSaveHostKey = True And Regex.IsMatch(tempOutPut, regxForTunnelSaveHostKey) = True) Then
