@@ -405,7 +405,7 @@ Partial Public Class FormMain
             Next
         End If
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_SaveAs.Click
+    Private Sub MenuItem_SaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_SaveAs.Click
         Dim SaveFD As New SaveFileDialog
         With SaveFD
             .CheckPathExists = True
@@ -422,7 +422,7 @@ Partial Public Class FormMain
         End If
     End Sub
 
-    Private Sub ImportFileToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_ImportFile.Click
+    Private Sub MenuItem_ImportFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_ImportFile.Click
         Dim openfd As New OpenFileDialog
         With openfd
             .CheckPathExists = True
@@ -499,7 +499,7 @@ Partial Public Class FormMain
     Private Sub B_Showpass_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpass.MouseDown
         ' The password is shown only while the mouse button is held down, and masked again on
         ' release.
-        TGSSHSPassword.UseSystemPasswordChar = Not True
+        TGSSHSPassword.UseSystemPasswordChar = False
     End Sub
 
     Private Sub B_Showpass_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpass.MouseUp
@@ -507,18 +507,18 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub B_Showpass_remote_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpass_remote.MouseDown
-        T_GSSHPWD_Remote.UseSystemPasswordChar = Not True
+        T_GSSHPWD_Remote.UseSystemPasswordChar = False
     End Sub
 
     Private Sub B_Showpass_remote_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpass_remote.MouseUp
         T_GSSHPWD_Remote.UseSystemPasswordChar = True
     End Sub
 
-    Private Sub BButton9_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpwd_Dyn.MouseDown
-        T_PWD_Dyn.UseSystemPasswordChar = Not True
+    Private Sub B_Showpwd_Dyn_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpwd_Dyn.MouseDown
+        T_PWD_Dyn.UseSystemPasswordChar = False
     End Sub
 
-    Private Sub Button9_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpwd_Dyn.MouseUp
+    Private Sub B_Showpwd_Dyn_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles B_Showpwd_Dyn.MouseUp
         T_PWD_Dyn.UseSystemPasswordChar = True
     End Sub
 
