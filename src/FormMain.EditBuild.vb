@@ -190,8 +190,7 @@ Partial Public Class FormMain
     ''' </summary>
     Private Sub BReset_Click(sender As Object, e As EventArgs) Handles BReset.Click
         If DGV_Tunnel.SelectedRows.Count = 1 AndAlso Not IsNothing(DGV_Tunnel.SelectedRows(0).Cells(0).Value) Then
-            Dim cell As DataGridViewCell = DGV_Tunnel.SelectedRows(0).Cells(0)
-            LoadOriginalData(cell.Value)
+            LoadOriginalData(DGV_Tunnel.SelectedRows(0).Cells(0).Value)
         Else
             TTName.Text = ""
             TLPort.Text = ""
@@ -206,10 +205,9 @@ Partial Public Class FormMain
 
     Private Sub B_Reset_Remote_Click(sender As Object, e As EventArgs) Handles B_Reset_Remote.Click
         If DGV_Tunnel.SelectedRows.Count = 1 AndAlso Not IsNothing(DGV_Tunnel.SelectedRows(0).Cells(0).Value) Then
-            Dim cell As DataGridViewCell = DGV_Tunnel.SelectedRows(0).Cells(0)
             ' LoadOriginalData picks the tab from the saved tunnel type, not from the button that
             ' was pressed.
-            LoadOriginalData(cell.Value)
+            LoadOriginalData(DGV_Tunnel.SelectedRows(0).Cells(0).Value)
         Else
             T_TN_Remote.Text = ""
             T_RSP_Remote.Text = ""
@@ -224,8 +222,7 @@ Partial Public Class FormMain
 
     Private Sub B_Reset_Dyn_Click(sender As Object, e As EventArgs) Handles B_Reset_Dyn.Click
         If DGV_Tunnel.SelectedRows.Count = 1 AndAlso Not IsNothing(DGV_Tunnel.SelectedRows(0).Cells(0).Value) Then
-            Dim cell As DataGridViewCell = DGV_Tunnel.SelectedRows(0).Cells(0)
-            LoadOriginalData(cell.Value)
+            LoadOriginalData(DGV_Tunnel.SelectedRows(0).Cells(0).Value)
         Else
             T_TN_Dyn.Text = ""
             T_MCP_Dyn.Text = ""
@@ -405,15 +402,15 @@ Partial Public Class FormMain
         ' earlier entry with the same name.
         If tunnelsInfo.Count < 1 Then
             'initial the first tunnel 
-            Dim t As New TunnelHandler(lh_port, sshs, user, pwd, rs_server, rs_port)
-            Dim tt As New Thread(AddressOf t.BuildPF)
-            threadPool.Add(tt)
+            Dim tunnel As New TunnelHandler(lh_port, sshs, user, pwd, rs_server, rs_port)
+            Dim buildThread As New Thread(AddressOf tunnel.BuildPF)
+            threadPool.Add(buildThread)
             ' Background threads do not keep the process alive once the main form has closed.
-            tt.IsBackground = True
+            buildThread.IsBackground = True
             ' The entry is in tunnelsInfo before its thread runs, so the next limit check already
             ' counts it.
-            tunnelsInfo.Add(New Object() {tunnelname, t, generateStatusDetailForm, False})
-            tt.Start()
+            tunnelsInfo.Add(New Object() {tunnelname, tunnel, generateStatusDetailForm, False})
+            buildThread.Start()
         Else
             For t As Integer = 0 To tunnelsInfo.Count - 1
                 ' Only an entry with the same name and a True flag is stopped and removed. One
@@ -431,12 +428,12 @@ Partial Public Class FormMain
             Next
             ' On this tab the port text goes to TunnelHandler as a string. The remote and dynamic
             ' tabs parse it to Integer first.
-            Dim tt As TunnelHandler = New TunnelHandler(lh_port, sshs, user, pwd, rs_server, rs_port)
-            Dim ttt As New Thread(AddressOf tt.BuildPF)
-            threadPool.Add(ttt)
-            ttt.IsBackground = True
-            tunnelsInfo.Add(New Object() {tunnelname, tt, generateStatusDetailForm(), False})
-            ttt.Start()
+            Dim tunnel As New TunnelHandler(lh_port, sshs, user, pwd, rs_server, rs_port)
+            Dim buildThread As New Thread(AddressOf tunnel.BuildPF)
+            threadPool.Add(buildThread)
+            buildThread.IsBackground = True
+            tunnelsInfo.Add(New Object() {tunnelname, tunnel, generateStatusDetailForm(), False})
+            buildThread.Start()
         End If
         BStop.Enabled = True
     End Sub
@@ -456,12 +453,12 @@ Partial Public Class FormMain
         Dim rs_port As String = T_MCP_Remote.Text
         If tunnelsInfo.Count < 1 Then
             'initial the first tunnel 
-            Dim t As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd, rs_server, rs_port)
-            Dim tt As New Thread(AddressOf t.BuildPF)
-            threadPool.Add(tt)
-            tt.IsBackground = True
-            tunnelsInfo.Add(New Object() {tunnelname, t, generateStatusDetailForm, False})
-            tt.Start()
+            Dim tunnel As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd, rs_server, rs_port)
+            Dim buildThread As New Thread(AddressOf tunnel.BuildPF)
+            threadPool.Add(buildThread)
+            buildThread.IsBackground = True
+            tunnelsInfo.Add(New Object() {tunnelname, tunnel, generateStatusDetailForm, False})
+            buildThread.Start()
         Else
             For t As Integer = 0 To tunnelsInfo.Count - 1
                 If tunnelsInfo(t)(0) = tunnelname And tunnelsInfo(t)(3) = True Then
@@ -471,12 +468,12 @@ Partial Public Class FormMain
                     Exit For
                 End If
             Next
-            Dim tt As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd, rs_server, rs_port)
-            Dim ttt As New Thread(AddressOf tt.BuildPF)
-            threadPool.Add(ttt)
-            ttt.IsBackground = True
-            tunnelsInfo.Add(New Object() {tunnelname, tt, generateStatusDetailForm, False})
-            ttt.Start()
+            Dim tunnel As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd, rs_server, rs_port)
+            Dim buildThread As New Thread(AddressOf tunnel.BuildPF)
+            threadPool.Add(buildThread)
+            buildThread.IsBackground = True
+            tunnelsInfo.Add(New Object() {tunnelname, tunnel, generateStatusDetailForm, False})
+            buildThread.Start()
         End If
         B_STOP_Remote.Enabled = True
     End Sub
@@ -494,12 +491,12 @@ Partial Public Class FormMain
         Dim pwd As String = T_PWD_Dyn.Text
         If tunnelsInfo.Count < 1 Then
             'initial the first tunnel 
-            Dim t As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd)
-            Dim tt As New Thread(AddressOf t.BuildPF)
-            threadPool.Add(tt)
-            tt.IsBackground = True
-            tunnelsInfo.Add(New Object() {tunnelname, t, generateStatusDetailForm, False})
-            tt.Start()
+            Dim tunnel As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd)
+            Dim buildThread As New Thread(AddressOf tunnel.BuildPF)
+            threadPool.Add(buildThread)
+            buildThread.IsBackground = True
+            tunnelsInfo.Add(New Object() {tunnelname, tunnel, generateStatusDetailForm, False})
+            buildThread.Start()
         Else
             For t As Integer = 0 To tunnelsInfo.Count - 1
                 If tunnelsInfo(t)(0) = tunnelname And tunnelsInfo(t)(3) = True Then
@@ -509,12 +506,12 @@ Partial Public Class FormMain
                     Exit For
                 End If
             Next
-            Dim tt As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd)
-            Dim ttt As New Thread(AddressOf tt.BuildPF)
-            threadPool.Add(ttt)
-            ttt.IsBackground = True
-            tunnelsInfo.Add(New Object() {tunnelname, tt, generateStatusDetailForm, False})
-            ttt.Start()
+            Dim tunnel As New TunnelHandler(Integer.Parse(lh_port), sshs, user, pwd)
+            Dim buildThread As New Thread(AddressOf tunnel.BuildPF)
+            threadPool.Add(buildThread)
+            buildThread.IsBackground = True
+            tunnelsInfo.Add(New Object() {tunnelname, tunnel, generateStatusDetailForm, False})
+            buildThread.Start()
         End If
         B_Stop_Dyn.Enabled = True
     End Sub

@@ -16,13 +16,8 @@ Partial Public Class FormMain
                     Invoke(New Delegate_ModifyStatus(AddressOf ModifyControlsAboutStatus), {tunnelsInfo(ic)(0), CType(tunnelsInfo(ic)(1), TunnelHandler).getStatus(), CType(tunnelsInfo(ic)(1), TunnelHandler).getOutPut()})
                     tunnelsInfo(ic)(3) = CType(tunnelsInfo(ic)(1), TunnelHandler).IsEnd()
                     If Not tunnelsInfo(ic)(3) Then
-                        Dim K As String = ""
                         Invoke(New Delegate_ModifyStatus(AddressOf ModifyControlsAboutStatus), {tunnelsInfo(ic)(0), CType(tunnelsInfo(ic)(1), TunnelHandler).getStatus(), CType(tunnelsInfo(ic)(1), TunnelHandler).getOutPut()})
                         tunnelsInfo(ic)(3) = CType(tunnelsInfo(ic)(1), TunnelHandler).IsEnd()
-                    Else
-                        Dim cc As Object = tunnelsInfo(ic)(0)
-                        Dim cs As String = CType(tunnelsInfo(ic)(1), TunnelHandler).getStatus()
-                        Dim co As String = CType(tunnelsInfo(ic)(1), TunnelHandler).getOutPut()
                     End If
                 Next
             End If
@@ -484,8 +479,7 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub ToolStripButton_Lan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_Lan.Click
-        Dim str As String = ToolStripButton_Lan.Text.Trim
-        Select Case str
+        Select Case ToolStripButton_Lan.Text.Trim
             ' Only the exact button text "中文" selects "zh". Any other text clears the setting, and
             ' the user is told the change through lanchange.
             Case "中文"

@@ -53,7 +53,6 @@ Public Class XMLHandler
         Dim Ereplace As Boolean = False
         If root.ChildNodes.Count > 0 Then
             For i = 0 To root.ChildNodes.Count - 1
-                Dim xn As XmlNode = root.ChildNodes(i)
                 If root.ChildNodes(i).Name = tunnelName Then
                     Dim e1 As XmlElement = doc.CreateElement(newTunnelName)
                     e1.SetAttribute(type, tunnelType)
@@ -103,7 +102,6 @@ Public Class XMLHandler
         Dim root = doc.SelectSingleNode("//" + rootNodeName)
         If root.ChildNodes.Count > 0 Then
             For i = 0 To root.ChildNodes.Count - 1
-                Dim xn As XmlNode = root.ChildNodes(i)
                 If root.ChildNodes(i).Name = TunnelName Then
                     root.RemoveChild(root.ChildNodes(i))
                     Exit For
