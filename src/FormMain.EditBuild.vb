@@ -3,9 +3,6 @@ Imports System.Threading
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
 
-    'str  
-    'int
-
     'Form events
     Private Sub BAdd_Click(sender As Object, e As EventArgs) Handles BAdd.Click
         ' Clear the old selection first so the row added below is the only selected row.

@@ -112,12 +112,12 @@ Partial Public Class FormMain
         DGV_Tunnel.Columns(0).Resizable = DataGridViewTriState.[True]
 
         ' If the file holds no tunnels, the grid stays empty and the forms still reset below.
-        Dim tunnelsInfo As ArrayList = xmlHandler.getTunnels()
-        If tunnelsInfo.Count > 0 Then
-            For i As Integer = 0 To tunnelsInfo.Count - 1
+        Dim savedTunnels As ArrayList = xmlHandler.getTunnels()
+        If savedTunnels.Count > 0 Then
+            For i As Integer = 0 To savedTunnels.Count - 1
                 ' Each entry is indexed as (0) name and (1) type. The rows are added in file order
                 ' with status Notstarted.
-                InsertTunnelsTableFromXML(tunnelsInfo(i)(0), tunnelsInfo(i)(1))
+                InsertTunnelsTableFromXML(savedTunnels(i)(0), savedTunnels(i)(1))
             Next
         End If
 
@@ -131,10 +131,10 @@ Partial Public Class FormMain
 
         ' The monitor runs as a background thread, so it does not keep the process alive after the
         ' form closes. It is kept in threadPool so it can be found later.
-        Dim startThread As Thread = New Thread(New ThreadStart(AddressOf MonitorTunnelStatus))
-        threadPool.Add(startThread)
-        startThread.IsBackground = True
-        startThread.Start()
+        Dim monitorThread As Thread = New Thread(New ThreadStart(AddressOf MonitorTunnelStatus))
+        threadPool.Add(monitorThread)
+        monitorThread.IsBackground = True
+        monitorThread.Start()
 
     End Sub
 
