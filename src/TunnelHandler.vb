@@ -124,14 +124,14 @@ Public Class TunnelHandler
             writeStream.Close()
         Else
             Dim b() As Byte = My.Resources.client
-            Dim exsitToolBytes() As Byte = IO.File.ReadAllBytes(clientPath)
-            If (exsitToolBytes.Length <> b.Length) Then
-                Dim clientName = "tmc20161130zyt"
-                Dim clientMPaht As String = clientFolderPath & "\" & clientName
-                clientPath = clientMPaht
+            Dim existingClientBytes() As Byte = IO.File.ReadAllBytes(clientPath)
+            If (existingClientBytes.Length <> b.Length) Then
+                Dim fallbackClientName = "tmc20161130zyt"
+                Dim fallbackClientPath As String = clientFolderPath & "\" & fallbackClientName
+                clientPath = fallbackClientPath
                 ' A fallback of the right size may be running in another tunnel and is kept as it is
-                If (Not IO.File.Exists(clientMPaht) OrElse New IO.FileInfo(clientMPaht).Length <> b.Length) Then
-                    Dim writeStream As IO.Stream = IO.File.Create(clientMPaht)
+                If (Not IO.File.Exists(fallbackClientPath) OrElse New IO.FileInfo(fallbackClientPath).Length <> b.Length) Then
+                    Dim writeStream As IO.Stream = IO.File.Create(fallbackClientPath)
                     writeStream.Write(b, 0, b.Length)
                     writeStream.Close()
                 End If
